@@ -6,6 +6,7 @@ Public Class Form1Tests
     Implements IDisposable
 
     Const KeyName = "System\CurrentControlSet\Control\GraphicsDrivers"
+    Const Restart = "You must restart the computer for the changes to take effect"
     Shared ReadOnly Boxes() As String = {"ComboBox1", "ComboBox2", "ComboBox3", "ComboBox4", "ComboBox5"}
     Private form As WindowsApplication1.Form1
 
@@ -58,8 +59,16 @@ Public Class Form1Tests
         Return Messages(AddressOf form.Show)
     End Function
 
+    Private Function Box(name As String) As ComboBox
+        Return form.Controls(name)
+    End Function
+
     Private Function Shown() As String()
-        Return Array.ConvertAll(Boxes, Function(name) form.Controls(name).Text)
+        Return Array.ConvertAll(Boxes, Function(name) Box(name).Text)
+    End Function
+
+    Private Function Press(button As String) As List(Of String)
+        Return Messages(AddressOf CType(form.Controls(button), Button).PerformClick)
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -71,5 +80,48 @@ Public Class Form1Tests
         Store("TdrLevel", 0, "TdrDelay", 10, "TdrDdiDelay", 7, "TdrLimitTime", 90, "TdrLimitCount", 8)
         Assert.Empty(Show())
         Assert.Equal({"Disabled", "10", "7", "90", "8"}, Shown())
+    End Sub
+
+    <Fact>
+    Public Sub Apply_WritesChoicesAndRemovesDefaults()
+        Store("TdrDelay", 10, "TdrLimitCount", 8)
+        Show()
+        Box("ComboBox1").SelectedItem = "Disabled"
+        Box("ComboBox2").SelectedItem = "2"
+        Box("ComboBox4").SelectedItem = "90"
+        Assert.Equal({Restart}, Press("Button1"))
+        Assert.Equal(0, Stored("TdrLevel"))
+        Assert.Null(Stored("TdrDelay"))
+        Assert.Null(Stored("TdrDdiDelay"))
+        Assert.Equal(90, Stored("TdrLimitTime"))
+        Assert.Equal(8, Stored("TdrLimitCount"))
+    End Sub
+
+    <Fact>
+    Public Sub Default_RemovesEveryTdrValueAndKeepsTheOthers()
+        Store("TdrLevel", 0, "TdrDelay", 10, "TdrDdiDelay", 7, "TdrLimitTime", 90, "TdrLimitCount", 8)
+        Show()
+        Assert.Equal({Restart}, Press("Button2"))
+        Assert.Equal({"Enabled", "2", "5", "60", "5"}, Shown())
+        Using key = Registry.LocalMachine.OpenSubKey(KeyName)
+            Assert.Equal({"DxgKrnlVersion"}, key.GetValueNames())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Load_ValueOutsideTheListWarnsAndShowsTheDefault()
+        Store("TdrDelay", 100, "TdrDdiDelay", 7, "TdrLimitTime", 90)
+        Assert.NotEmpty(Assert.Single(Show()))
+        Assert.Equal({"Enabled", "2", "7", "90", "5"}, Shown())
+    End Sub
+
+    <Fact>
+    Public Sub Load_MatchesNamesWithoutCaseAndKeepsTheDelaysApart()
+        Store("TDRDELAY", 7, "tdrlevel", 3)
+        Assert.Empty(Show())
+        Assert.Equal({"Enabled", "7", "5", "60", "5"}, Shown())
+        Store("TdrDdiDelay", 9)
+        Assert.Empty(Show())
+        Assert.Equal({"Enabled", "2", "9", "60", "5"}, Shown())
     End Sub
 End Class
