@@ -6,19 +6,17 @@ Imports Microsoft.Win32
 ''' </summary>
 Public Class Form1
     Dim regkey As Microsoft.Win32.RegistryKey
-    Dim versiondouble As Double
+    Dim osversion As Version
     ''' <summary>
     ''' Fills the five boxes from the registry. Each block sets its box to index 0 unless a matching
     ''' value is found, and an error in one block does not stop the others.
     ''' </summary>
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
-            ' Removing the dots turns the version into one long number, e.g. "6.1.7601.65536"
-            ' becomes 61760165536. If the conversion fails, the Catch below only warns and loading
-            ' carries on.
-            versiondouble = My.Computer.Info.OSVersion.Replace(".", "")
-            ' The string is coerced to Double before the comparison.
-            If versiondouble < "6060010" Then
+            ' The version is compared part by part with Vista SP1's 6.0.6001. If it can't be read,
+            ' the Catch below only warns and loading carries on.
+            osversion = New Version(My.Computer.Info.OSVersion)
+            If osversion < New Version(6, 0, 6001) Then
                 MsgBox("Windows Vista SP1 is the minimum Requirement")
                 Application.Exit()
                 Exit Sub
@@ -57,7 +55,7 @@ Public Class Form1
                         ' The list starts at "2", so the index is the value minus 2; e.g. 10 gives
                         ' index 8. A value outside 2 to 60 throws, and the Catch falls back to
                         ' index 0.
-                        ComboBox2.SelectedIndex = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("System\CurrentControlSet\Control\GraphicsDrivers").GetValue(I).ToString() - 2
+                        ComboBox2.SelectedItem = ComboBox2.Items(Microsoft.Win32.Registry.LocalMachine.OpenSubKey("System\CurrentControlSet\Control\GraphicsDrivers").GetValue(I).ToString() - 2)
                         Exit For
                     Else
                         ComboBox2.SelectedIndex = 0
@@ -76,7 +74,7 @@ Public Class Form1
                 If Not String.IsNullOrEmpty(Trim(I)) Then
                     If I.ToLower.Contains("tdrddidelay") Then
                         ' The list runs from "5" to "9"; e.g. a stored 7 gives index 2.
-                        ComboBox3.SelectedIndex = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("System\CurrentControlSet\Control\GraphicsDrivers").GetValue(I).ToString() - 5
+                        ComboBox3.SelectedItem = ComboBox3.Items(Microsoft.Win32.Registry.LocalMachine.OpenSubKey("System\CurrentControlSet\Control\GraphicsDrivers").GetValue(I).ToString() - 5)
                         Exit For
                     Else
                         ComboBox3.SelectedIndex = 0
@@ -95,7 +93,7 @@ Public Class Form1
                 If Not String.IsNullOrEmpty(Trim(I)) Then
                     If I.ToLower.Contains("tdrlimittime") Then
                         ' The list runs from "60" to "120"; e.g. a stored 90 gives index 30.
-                        ComboBox4.SelectedIndex = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("System\CurrentControlSet\Control\GraphicsDrivers").GetValue(I).ToString() - 60
+                        ComboBox4.SelectedItem = ComboBox4.Items(Microsoft.Win32.Registry.LocalMachine.OpenSubKey("System\CurrentControlSet\Control\GraphicsDrivers").GetValue(I).ToString() - 60)
                         Exit For
                     Else
                         ComboBox4.SelectedIndex = 0
@@ -114,7 +112,7 @@ Public Class Form1
                 If Not String.IsNullOrEmpty(Trim(I)) Then
                     If I.ToLower.Contains("tdrlimitcount") Then
                         ' The list runs from "5" to "10"; e.g. a stored 8 gives index 3.
-                        ComboBox5.SelectedIndex = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("System\CurrentControlSet\Control\GraphicsDrivers").GetValue(I).ToString - 5
+                        ComboBox5.SelectedItem = ComboBox5.Items(Microsoft.Win32.Registry.LocalMachine.OpenSubKey("System\CurrentControlSet\Control\GraphicsDrivers").GetValue(I).ToString - 5)
                         Exit For
                     Else
                         ComboBox5.SelectedIndex = 0
