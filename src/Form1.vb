@@ -25,8 +25,8 @@ Public Class Form1
             MsgBox("Note: This application Required Windows Vista SP1 or Higher.")
         End Try
         Try
-            Dim a() As String = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("System\CurrentControlSet\Control\GraphicsDrivers").GetValueNames
-            For Each I In a
+            Dim names() As String = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("System\CurrentControlSet\Control\GraphicsDrivers").GetValueNames
+            For Each I In names
                 If Not String.IsNullOrEmpty(Trim(I)) Then
                     ' The name is matched case-insensitively by substring. Only a stored 0 shows
                     ' "Disabled", and Exit For keeps later names from resetting the box to index
@@ -46,8 +46,8 @@ Public Class Form1
             MsgBox(ex.Message)
         End Try
         Try
-            Dim a() As String = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("System\CurrentControlSet\Control\GraphicsDrivers").GetValueNames
-            For Each I In a
+            Dim names() As String = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("System\CurrentControlSet\Control\GraphicsDrivers").GetValueNames
+            For Each I In names
                 If Not String.IsNullOrEmpty(Trim(I)) Then
                     ' "tdrdelay" is not a substring of "tdrddidelay", so this does not pick up
                     ' TdrDdiDelay.
@@ -69,8 +69,8 @@ Public Class Form1
             MsgBox(ex.Message)
         End Try
         Try
-            Dim a() As String = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("System\CurrentControlSet\Control\GraphicsDrivers").GetValueNames
-            For Each I In a
+            Dim names() As String = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("System\CurrentControlSet\Control\GraphicsDrivers").GetValueNames
+            For Each I In names
                 If Not String.IsNullOrEmpty(Trim(I)) Then
                     If I.ToLower.Contains("tdrddidelay") Then
                         ' The list runs from "5" to "9"; e.g. a stored 7 gives index 2.
@@ -88,8 +88,8 @@ Public Class Form1
             MsgBox(ex.Message)
         End Try
         Try
-            Dim a() As String = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("System\CurrentControlSet\Control\GraphicsDrivers").GetValueNames
-            For Each I In a
+            Dim names() As String = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("System\CurrentControlSet\Control\GraphicsDrivers").GetValueNames
+            For Each I In names
                 If Not String.IsNullOrEmpty(Trim(I)) Then
                     If I.ToLower.Contains("tdrlimittime") Then
                         ' The list runs from "60" to "120"; e.g. a stored 90 gives index 30.
@@ -107,8 +107,8 @@ Public Class Form1
             MsgBox(ex.Message)
         End Try
         Try
-            Dim a() As String = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("System\CurrentControlSet\Control\GraphicsDrivers").GetValueNames
-            For Each I In a
+            Dim names() As String = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("System\CurrentControlSet\Control\GraphicsDrivers").GetValueNames
+            For Each I In names
                 If Not String.IsNullOrEmpty(Trim(I)) Then
                     If I.ToLower.Contains("tdrlimitcount") Then
                         ' The list runs from "5" to "10"; e.g. a stored 8 gives index 3.
